@@ -302,6 +302,7 @@ Partial Class frmMain
         'treeContents
         '
         Me.treeContents.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.treeContents.ImageList = Me.imglstTree
         Me.treeContents.Location = New System.Drawing.Point(0, 0)
         Me.treeContents.Name = "treeContents"
         Me.treeContents.Size = New System.Drawing.Size(200, 495)

@@ -56,6 +56,7 @@ Public Class frmMain
 
         If InitDatabase() = False Then
             MsgBox("데이터베이스에 연결 실패하여 프로그램을 종료합니다.", MsgBoxStyle.Information, "알림")
+            Me.Close()
             Exit Sub
         End If
 
@@ -227,7 +228,7 @@ Public Class frmMain
 
     Public Function GetConnectionStr() As String
         Dim strConnection As String
-        strConnection = "Server=tipdb.example;DataBase=TipDB;user=tipuser;password=<DB_PASSWORD>"
+        strConnection = Configuration.ConfigurationManager.ConnectionStrings("TipDB").ConnectionString
 
         Return strConnection
     End Function
@@ -600,7 +601,7 @@ Public Class frmMain
     ''' The query must return TF_SEQ, TF_TITLE and TF_GROUP. The list is cleared before it runs, so
     ''' an error leaves it empty or partly filled.
     ''' </summary>
-    Public Sub GetSearchResult(strSQL As String)
+    Public Sub GetSearchResult(strSQL As String, ParamArray sqlParams As SqlParameter())
         Dim sqlDR As SqlDataReader
         Dim strSeq As String
         Dim strTitle As String
@@ -609,6 +610,7 @@ Public Class frmMain
         Try
 
             Dim command As New SqlCommand(strSQL, m_sqlConn)
+            command.Parameters.AddRange(sqlParams)
 
             lvResult.Items.Clear()
 
@@ -798,7 +800,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub tsmEditTip_Click(sender As Object, e As EventArgs) Handles tsmEditTip.Click
+    Private Sub tsmEditTip_Click(sender As Object, e As EventArgs) Handles tsmEditTip.Click, 팁수정ToolStripMenuItem.Click
 
         Dim frmAddTip As New frmAdd
         Dim tn As TreeNode = treeContents.SelectedNode
@@ -822,7 +824,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub tsmDeleteTip_Click(sender As Object, e As EventArgs) Handles tsmDeleteTip.Click
+    Private Sub tsmDeleteTip_Click(sender As Object, e As EventArgs) Handles tsmDeleteTip.Click, 팁삭제ToolStripMenuItem.Click
         Dim tn As TreeNode = treeContents.SelectedNode
         Dim ptn As TreeNode
         Dim ntn As TreeNode
@@ -835,12 +837,12 @@ Public Class frmMain
                 DeleteItem(tn.Tag)
 
                 ptn = tn.Parent
-                treeContents.Nodes.Remove(tn)
+                tn.Remove()
 
                 ''Parent가 빈거라면 remove하며, 아니라면 첫번째 아이템을 찾아서 선택한다''
 
                 If ptn.LastNode Is Nothing Then
-                    treeContents.Nodes.Remove(ptn)
+                    ptn.Remove()
                 Else
                     ' Otherwise the first remaining tip is selected and its note loaded, so the
                     ' editor never shows the deleted tip.
@@ -928,11 +930,26 @@ Public Class frmMain
 
 
     Private Sub NewToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NewToolStripMenuItem.Click
-
+        ''선택한 팁의 내용을 blank.rtf 에서 새로 시작한다. 저장은 팁 내용 저장으로..
+        rtxtNote.LoadFile(BinaryToFile(Nothing))
     End Sub
 
     Private Sub ChangeFileToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ChangeFileToolStripMenuItem.Click
+        ''디스크의 rtf 파일을 팁 내용으로 읽는다.
+        OpenFileDialog1.Filter = "RTF 파일 (*.rtf)|*.rtf"
+        If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            rtxtNote.LoadFile(OpenFileDialog1.FileName)
+        End If
+    End Sub
 
+    Private Sub AddImageToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AddImageToolStripMenuItem.Click
+        ''그림 파일을 읽어서 커서 위치에 붙여 넣는다.
+        OpenFileDialog1.Filter = "그림 파일 (*.bmp;*.gif;*.jpg;*.png)|*.bmp;*.gif;*.jpg;*.png"
+        If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            img = Image.FromFile(OpenFileDialog1.FileName)
+            Clipboard.SetImage(img)
+            rtxtNote.Paste()
+        End If
     End Sub
 
     Private Sub tsmSearch_Click(sender As Object, e As EventArgs) Handles tsmSearch.Click
