@@ -48,13 +48,8 @@ Partial Public Class TipNoteTests
 
     <Test>
     Public Sub Login_Cancel_EndsTheProgram()
-        ' 취소 ends the whole process, so the program runs as its own process here.
-        Dim info As New Diagnostics.ProcessStartInfo("mono", """" & IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "TipNote.exe") & """") With {.UseShellExecute = False}
-        info.EnvironmentVariables("MONO_IOMAP") = "all"
-        Dim program As Diagnostics.Process = Diagnostics.Process.Start(info)
-        Diagnostics.Process.Start("xdotool", "search --sync --onlyvisible --name . sleep 1 windowfocus --sync %1 key Escape").WaitForExit(30000)
-
-        Assert.That(program.WaitForExit(30000), "the program ended")
+        ' 취소 ends the whole process, so the program runs as its own process; Escape presses 취소.
+        Assert.That(RunProgram("key Escape"), "the program ended")
     End Sub
 
     <Test>

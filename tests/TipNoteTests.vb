@@ -17,7 +17,9 @@ Partial Public Class TipNoteTests
     Private m_answers As New Queue(Of KeyValuePair(Of String, Action(Of Form)))
     ''' <summary>Captions of the dialogs answered, in order.</summary>
     Private m_dialogs As New List(Of String)
+    Private m_frmSeen As Form
     Private m_nWaited As Integer
+    Private m_failure As Exception
     Private WithEvents m_timer As New Timer With {.Interval = 50}
 
     <OneTimeSetUp>
@@ -62,6 +64,7 @@ Partial Public Class TipNoteTests
         Exec("INSERT INTO tblTip (TF_SEQ, TF_GROUP, TF_TITLE) VALUES (3, '화면', '분할 창')")
         m_answers.Clear()
         m_dialogs.Clear()
+        m_failure = Nothing
         m_timer.Start()
     End Sub
 
@@ -70,6 +73,7 @@ Partial Public Class TipNoteTests
         m_timer.Stop()
         If Not m_frm Is Nothing AndAlso Not m_frm.IsDisposed Then m_frm.Close()
         m_frm = Nothing
+        If Not m_failure Is Nothing Then Throw m_failure
         Assert.That(m_answers, Has.Count.EqualTo(0), "a dialog that was expected did not show")
     End Sub
 
@@ -96,20 +100,30 @@ Partial Public Class TipNoteTests
         For Each f As Form In Application.OpenForms
             If f.Visible AndAlso f.Modal Then frmFound = f
         Next
-        If frmFound Is Nothing Then Return
-        If m_answers.Count > 0 AndAlso m_answers.Peek().Key = frmFound.GetType().Name Then
+        ' A dialog is answered a while after it is first seen, when its Load (which may pump
+        ' messages) is over.
+        If Not frmFound Is m_frmSeen Then
+            m_frmSeen = frmFound
             m_nWaited = 0
+            Return
+        End If
+        If frmFound Is Nothing Then Return
+        If m_nWaited > 3 AndAlso m_answers.Count > 0 AndAlso m_answers.Peek().Key = frmFound.GetType().Name Then
             m_dialogs.Add(frmFound.Text)
             ' Mono does not tick a timer again while its Tick runs, so a new timer watches the
             ' dialogs that this answer opens.
             m_timer.Stop()
             m_timer = New Timer With {.Interval = 50}
             m_timer.Start()
-            m_answers.Dequeue().Value.Invoke(frmFound)
+            Try
+                m_answers.Dequeue().Value.Invoke(frmFound)
+            Catch ex As Exception
+                ' Thrown through the dialog's message loop it would end the run; TearDown reports it.
+                m_failure = ex
+            End Try
         Else
             m_nWaited += 1
             If m_nWaited > 200 Then
-                m_nWaited = 0
                 m_dialogs.Add("unexpected " & frmFound.GetType().Name & " " & frmFound.Text)
                 frmFound.DialogResult = DialogResult.Cancel
             End If
@@ -128,6 +142,24 @@ Partial Public Class TipNoteTests
         f.txtID.Text = strID
         f.txtPassword.Text = strPassword
         f.btnOK.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Runs TipNote.exe as its own process on its own display; the xdotool commands start with the
+    ''' first window focused. True when the program ended by itself, with exit code 0.
+    ''' </summary>
+    Private Function RunProgram(strXdotool As String) As Boolean
+        Dim info As New ProcessStartInfo("xvfb-run", "-a sh -c ""mono TipNote.exe & xdotool search --sync --onlyvisible --name . sleep 1 windowfocus --sync %1 " & strXdotool & "; wait $!""")
+        info.UseShellExecute = False
+        info.WorkingDirectory = TestContext.CurrentContext.TestDirectory
+        info.EnvironmentVariables("MONO_IOMAP") = "all"
+        Dim program As Process = Process.Start(info)
+        Return program.WaitForExit(60000) AndAlso program.ExitCode = 0
+    End Function
+
+    ''' <summary>Presses a button of a dialog by its text (OK, Open, ...).</summary>
+    Private Sub Press(f As Form, strButton As String)
+        f.Controls.OfType(Of Button).First(Function(b) b.Text = strButton).PerformClick()
     End Sub
 
     ''' <summary>Raises a control's event through its protected On... method.</summary>
