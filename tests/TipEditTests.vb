@@ -33,6 +33,21 @@ Partial Public Class TipNoteTests
     End Sub
 
     <Test>
+    Public Sub AddTip_IntoAnEmptyTable_IsNumberedOne()
+        Exec("DELETE FROM tblTip")
+        StartMain()
+        Answer("frmAdd", Sub(f As frmAdd)
+                             f.cboGroup.Text = "첫 그룹"
+                             f.txtTitle.Text = "첫 팁"
+                             f.btnOK.PerformClick()
+                         End Sub)
+        m_frm.tsmAddTip.PerformClick()
+
+        Assert.That(Exec("SELECT TF_SEQ FROM tblTip"), [Is].EqualTo(1))
+        Assert.That(TipNode("1").Text, [Is].EqualTo("첫 팁"))
+    End Sub
+
+    <Test>
     Public Sub AddTip_EmptyTitle_WritesNothing()
         StartMain()
         Answer("frmAdd", Sub(f As frmAdd)
