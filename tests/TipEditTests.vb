@@ -19,11 +19,7 @@ Partial Public Class TipNoteTests
         Assert.That(tnNew.ContextMenuStrip, [Is].SameAs(m_frm.ContextMenuStrip3))
 
         ' A group's context menu, a group typed in
-        Answer("frmAdd", Sub(f As frmAdd)
-                             f.cboGroup.Text = "네트워크"
-                             f.txtTitle.Text = "소켓"
-                             f.btnOK.PerformClick()
-                         End Sub)
+        AnswerAddTip("네트워크", "소켓")
         m_frm.팁추가ToolStripMenuItem.PerformClick()
 
         Assert.That(Exec("SELECT TF_GROUP || '/' || TF_TITLE FROM tblTip WHERE TF_SEQ = 5"), [Is].EqualTo("네트워크/소켓"))
@@ -36,11 +32,7 @@ Partial Public Class TipNoteTests
     Public Sub AddTip_IntoAnEmptyTable_IsNumberedOne()
         Exec("DELETE FROM tblTip")
         StartMain()
-        Answer("frmAdd", Sub(f As frmAdd)
-                             f.cboGroup.Text = "첫 그룹"
-                             f.txtTitle.Text = "첫 팁"
-                             f.btnOK.PerformClick()
-                         End Sub)
+        AnswerAddTip("첫 그룹", "첫 팁")
         m_frm.tsmAddTip.PerformClick()
 
         Assert.That(Exec("SELECT TF_SEQ FROM tblTip"), [Is].EqualTo(1))
@@ -77,5 +69,14 @@ Partial Public Class TipNoteTests
 
         Assert.That(Exec("SELECT TF_GROUP || '/' || TF_TITLE FROM tblTip WHERE TF_SEQ = 3"), [Is].EqualTo("창/분할 창 만들기"))
         Assert.That(TipNode("3").Parent.Text & "/" & TipNode("3").Text, [Is].EqualTo("창/분할 창 만들기"))
+    End Sub
+
+    ''' <summary>Fills frmAdd with this group and title and presses 확인.</summary>
+    Private Sub AnswerAddTip(strGroup As String, strTitle As String)
+        Answer("frmAdd", Sub(f As frmAdd)
+                             f.cboGroup.Text = strGroup
+                             f.txtTitle.Text = strTitle
+                             f.btnOK.PerformClick()
+                         End Sub)
     End Sub
 End Class
