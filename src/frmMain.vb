@@ -513,8 +513,10 @@ Public Class frmMain
         Catch ex As SqlException
             SqlTran.Rollback()
             MsgBox(ex.Message, MsgBoxStyle.Critical, "오류")
+            Return False
         End Try
 
+        Return True
     End Function
 
     ''' <summary>
@@ -834,7 +836,9 @@ Public Class frmMain
         If tn.ImageIndex = TREE_IMAGE.TI_ITEM Then
             nResult = MsgBox("선택한 아이템을 삭제하시겠습니까?", MsgBoxStyle.YesNo, "알림")
             If nResult = MsgBoxResult.Yes Then
-                DeleteItem(tn.Tag)
+                If DeleteItem(tn.Tag) = False Then
+                    Exit Sub
+                End If
 
                 ptn = tn.Parent
                 tn.Remove()
