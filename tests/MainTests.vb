@@ -102,7 +102,7 @@ Partial Public Class TipNoteTests
     <Test>
     Public Sub Exit_EndsTheProgram()
         ' Application.Exit ends the whole process, so the program runs as its own process: it logs
-        ' in, then 파일 > 종료 is clicked.
-        Assert.That(RunProgram("type admin; xdotool key Tab type 1234; xdotool key Return; xdotool search --sync --onlyvisible --name '^TipNote$' sleep 2 mousemove --window %1 30 12 click 1 sleep 1 mousemove --window %1 40 115 click 1"), "the program ended")
+        ' in, then 파일 is clicked and its last item, 종료, chosen by keys (its place depends on the font).
+        Assert.That(RunProgram("type admin; xdotool key Tab type 1234; xdotool key Return; xdotool search --sync --onlyvisible --name '^TipNote$' sleep 2 mousemove --window %1 30 12 click 1 sleep 1 key Up sleep 1 key Return"), "the program ended")
     End Sub
 End Class
