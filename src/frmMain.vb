@@ -214,12 +214,12 @@ Public Class frmMain
     ''' </summary>
     Private Sub tvContextMenuStrip()
 
-        For Each i As TreeNode In treeContents.Nodes(0).Nodes
+        For Each tnGroup As TreeNode In treeContents.Nodes(0).Nodes
 
-            i.ContextMenuStrip = ContextMenuStrip2
+            tnGroup.ContextMenuStrip = ContextMenuStrip2
 
-            For Each k As TreeNode In i.Nodes
-                k.ContextMenuStrip = ContextMenuStrip3
+            For Each tnItem As TreeNode In tnGroup.Nodes
+                tnItem.ContextMenuStrip = ContextMenuStrip3
             Next
 
         Next
