@@ -690,12 +690,12 @@ Public Class frmMain
 
     ''menu ''
     Private Sub FontToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FontToolStripMenuItem.Click
-        Dim s As DialogResult
+        Dim dlgResult As DialogResult
         ' Without ShowColor the dialog offers no colour choice, and the colour applied below would
         ' not be one the user picked.
         FontDialog1.ShowColor = True
-        s = FontDialog1.ShowDialog()
-        If s = Windows.Forms.DialogResult.OK Then
+        dlgResult = FontDialog1.ShowDialog()
+        If dlgResult = Windows.Forms.DialogResult.OK Then
             rtxtNote.SelectionFont = FontDialog1.Font
             rtxtNote.SelectionColor = FontDialog1.Color
         End If
@@ -704,18 +704,18 @@ Public Class frmMain
     End Sub
 
     Private Sub SelectionBackColorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SelectionBackColorToolStripMenuItem.Click
-        Dim s As DialogResult
-        s = ColorDialog1.ShowDialog()
-        If s = Windows.Forms.DialogResult.OK Then
+        Dim dlgResult As DialogResult
+        dlgResult = ColorDialog1.ShowDialog()
+        If dlgResult = Windows.Forms.DialogResult.OK Then
             rtxtNote.SelectionBackColor = ColorDialog1.Color
         End If
 
     End Sub
 
     Private Sub ForeColorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ForeColorToolStripMenuItem.Click
-        Dim s As DialogResult
-        s = ColorDialog1.ShowDialog()
-        If s = Windows.Forms.DialogResult.OK Then
+        Dim dlgResult As DialogResult
+        dlgResult = ColorDialog1.ShowDialog()
+        If dlgResult = Windows.Forms.DialogResult.OK Then
             rtxtNote.SelectionColor = ColorDialog1.Color
         End If
     End Sub
