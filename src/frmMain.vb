@@ -405,7 +405,7 @@ Public Class frmMain
         Catch ex As Exception
 
             sqlDR.Close()
-            Return CStr(1)
+            Return "1"
 
         End Try
 
@@ -816,7 +816,7 @@ Public Class frmMain
 
             frmAddTip.SetParent(Me)
             frmAddTip.SetMode(FORM_MODE.FM_UPDATE)
-            frmAddTip.SetUpdateInfo(ptn.Text, tn.Text, CStr(tn.Tag))
+            frmAddTip.SetUpdateInfo(ptn.Text, tn.Text, tn.Tag)
             frmAddTip.ShowDialog(Me)
 
         Else
