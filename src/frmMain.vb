@@ -290,7 +290,6 @@ Public Class frmMain
         Dim tnParent As TreeNode
 
         tnParent = treeContents.Nodes.Item(0)
-        tnSearch = Nothing
         tnSearch = tnParent.FirstNode
 
         Do While Not tnSearch Is Nothing
@@ -423,7 +422,6 @@ Public Class frmMain
         Dim tnParent As TreeNode
 
         tnParent = treeContents.Nodes.Item(0)
-        tnSearch = Nothing
         tnSearch = tnParent.FirstNode
 
         Do While Not tnSearch Is Nothing
